@@ -84,7 +84,6 @@ Public Class LoanCalculation
         OpenURL()
         CustomerAlert()
         TabControl1.BringToFront()
-        lbLocation.Text = sFilePath
         Dim args As String
         ' The last non-empty command-line argument becomes the file to open.
         For Each args In My.Application.CommandLineArgs
@@ -96,6 +95,7 @@ Public Class LoanCalculation
 
             End Try
         Next
+        lbLocation.Text = sFilePath
         OpenFiles()
         OpenLoan()
     End Sub
@@ -161,8 +161,10 @@ Public Class LoanCalculation
         End If
     End Sub
     Private Sub NewTab_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewTab.Enter
-        ' Entering the placeholder tab creates a new loan tab and selects it.
-        LoanNewTab()
+        ' Entering the placeholder tab creates a new loan tab and selects it. Mono raises Enter in
+        ' the midst of a tab change, so the loan is added once the change is done, and only while
+        ' the placeholder is still the selected tab.
+        BeginInvoke(New MethodInvoker(Sub() If TabControl1.SelectedTab Is NewTab Then LoanNewTab()))
     End Sub
     Private Sub btnAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAbout.Click
         Dim LAbout As New AboutBox1
