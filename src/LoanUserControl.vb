@@ -611,9 +611,13 @@ Public Class LoanUserControl
     ''' needs a full recalculation.
     ''' </summary>
     Private Sub DataGridView1_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellValueChanged
-        ReCaleMonthOfInterest()
-        caleTotalAmountPaidOffAdditional()
-        caleInterestAddition()
+        ' Mono is still committing the edit here and cannot paint a grid rebound meanwhile, so the
+        ' recalculation runs once the edit is done.
+        BeginInvoke(New MethodInvoker(Sub()
+                                          ReCaleMonthOfInterest()
+                                          caleTotalAmountPaidOffAdditional()
+                                          caleInterestAddition()
+                                      End Sub))
     End Sub
 
     Private Sub DataGridView1_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting
@@ -783,6 +787,9 @@ Public Class LoanUserControl
 #Region " Common"
     Private Sub DataGridView1_DataError(ByVal sender As Object, ByVal e As Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
         AllFunction.DataGridViewErrorMessage()
+        ' Mono tries the edit again each time the grid loses focus, the message box included, so
+        ' the text is dropped to let the user type an amount afresh.
+        DataGridView1.CancelEdit()
     End Sub
 
     Private Sub DataGridView1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles DataGridView1.Paint

@@ -69,20 +69,26 @@ Public Class LoanScreenTests
     Public Sub ExtraTypedInTheScheduleRecomputesAndIsShownGreen()
         Dim loan = ShowLoans().userControl(0)
         EnterLoan(loan, "100000", "6", "30")
-        Dim cell = loan.DataGridView1.Rows(1).Cells(5)
-        cell.Value = 5000D
+        Dim grid = loan.DataGridView1
+        grid.CurrentCell = grid.Rows(1).Cells(5)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "5000"
+        grid.EndEdit()
+        Pump()
+        grid.DrawToBitmap(New Drawing.Bitmap(grid.Width, grid.Height), grid.ClientRectangle)
         Assert.Equal(5000D, loan.YearOfEstimate(1).AdditionalPrinciple)
         Assert.Equal(99900.45D - 100.05D - 5000D, Math.Round(loan.YearOfEstimate(1).CurrentUnpaidPrinciple, 2))
         Assert.NotEqual("0.00", loan.txtInterestSavingAddition.Text)
-        cell = loan.DataGridView1.Rows(1).Cells(5)
         Dim formatting As New DataGridViewCellFormattingEventArgs(5, 1, 5000D, GetType(String), New DataGridViewCellStyle)
-        GetType(DataGridView).GetMethod("OnCellFormatting", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(loan.DataGridView1, {formatting})
+        GetType(DataGridView).GetMethod("OnCellFormatting", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {formatting})
         Assert.Equal(Drawing.Color.LightGreen, formatting.CellStyle.BackColor)
 
-        loan.DataGridView1.CurrentCell = cell
-        loan.DataGridView1.BeginEdit(True)
-        loan.DataGridView1.EditingControl.Text = "abc"
-        Assert.Equal(1, Answering("Additional Payment", DialogResult.OK, Sub() loan.DataGridView1.EndEdit()))
+        grid.CurrentCell = grid.Rows(2).Cells(5)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "abc"
+        Assert.Equal(1, Answering("Additional Payment", DialogResult.OK, Sub() grid.EndEdit()))
+        Assert.False(grid.IsCurrentCellInEditMode)
+        Assert.Equal(0D, loan.YearOfEstimate(2).AdditionalPrinciple)
     End Sub
 
     <Fact>
