@@ -50,9 +50,8 @@ Module AllFunction
 
     ''' <summary>
     ''' Removes the selected loan tab. Another loan tab is selected first: the one before it, or
-    ''' the next one when it is the first. With none left the placeholder is selected; MouseOnTab
-    ''' is False meanwhile, so entering it adds a fresh loan only then. The caller removes
-    ''' userControl(RemoveIndex).
+    ''' the next one when it is the first. With none left the placeholder is selected, and entering
+    ''' it adds a fresh loan tab. The caller removes userControl(RemoveIndex).
     ''' </summary>
     Public Function DeleteTab(ByVal tabs As TabControl, ByRef MouseOnTab As Boolean, ByRef RemoveIndex As Integer) As Boolean
         Dim index As Integer = tabs.SelectedIndex
