@@ -112,6 +112,9 @@ Public Class LoanUserControl
         Validator.textBoxKeyPress(txtInterestRate, e)
     End Sub
     Private Sub txtInterestRate_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtInterestRate.Leave
+        ' Mono raises Leave again when the window is activated after a message box, with the box
+        ' still the window's active control; the box is not left then, so nothing is checked.
+        If ParentForm.ActiveControl Is Me And ActiveControl Is txtInterestRate Then Exit Sub
         Validator.txtInterestLeave(txtInterestRate, InterestRate)
         ' Leave repeats the 0 to 50 check, because TextChanged skips the message while the text
         ' contains "%".

@@ -102,7 +102,13 @@ Public Class LoanScreenTests
         Assert.False(KeyGetsIn(loan.txtMonths, "."c))
 
         EnterLoan(loan, "100000", "6", "30")
-        Assert.True(Answering("Interest Rate", DialogResult.OK, Sub() loan.txtInterestRate.Text = "60") >= 1)
+        ' After OK, Mono raises Leave again with the box still active: the message must not return.
+        Assert.Equal(1, Answering("Interest Rate", DialogResult.OK, Sub()
+                                                                        loan.txtInterestRate.Text = "60"
+                                                                        Raise(loan.txtInterestRate, "OnLeave", EventArgs.Empty)
+                                                                    End Sub))
+        Assert.Equal(1, Answering("Interest Rate", DialogResult.OK, AddressOf loan.txtYears.Select))
+        Assert.Same(loan.txtInterestRate, loan.ActiveControl)
         Assert.Equal("", loan.txtMonthlyPayment.Text)
         Assert.Equal("", loan.txtPaidOff.Text)
 
