@@ -85,16 +85,19 @@ Public Class LoanCalculation
         CustomerAlert()
         TabControl1.BringToFront()
         Dim args As String
-        ' The last non-empty command-line argument becomes the file to open.
-        For Each args In My.Application.CommandLineArgs
-            Try
-                If args <> "" Then
-                    sFilePath = args
-                End If
-            Catch ex As Exception
+        ' The last non-empty command-line argument becomes the file to open, unless the window was
+        ' given its file before Load (OpenNewFile's second window).
+        If sFilePath = "" Then
+            For Each args In My.Application.CommandLineArgs
+                Try
+                    If args <> "" Then
+                        sFilePath = args
+                    End If
+                Catch ex As Exception
 
-            End Try
-        Next
+                End Try
+            Next
+        End If
         lbLocation.Text = sFilePath
         OpenFiles()
         OpenLoan()

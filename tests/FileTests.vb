@@ -53,6 +53,18 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Public Sub WindowGivenItsFileBeforeLoadOpensItNotTheCommandLines()
+        Assert.NotEmpty(Environment.GetCommandLineArgs().Skip(1))
+        Dim path = SavedLoans()
+        Dim window As New LoanCalculation
+        SetPrivate(window, "sFilePath", path)
+        window.Show()
+        Pump()
+        Assert.Equal(path, window.lbLocation.Text)
+        Assert.Equal("Car ", window.TabControl1.TabPages(2).Text)
+    End Sub
+
+    <Fact>
     Public Sub SavedExtraPaymentSurvivesTheRoundTrip()
         Dim path = SavedLoans()
         Dim car = Opened(path).userControl(1)
