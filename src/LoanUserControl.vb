@@ -870,6 +870,15 @@ Public Class LoanUserControl
     End Sub
 
 #End Region
+    ''' <summary>
+    ''' In a text box, Ctrl+V pastes and Ctrl+A selects all; they reach the window's Print Preview
+    ''' and Save As shortcuts only from other controls.
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        If TypeOf ActiveControl Is TextBox And (keyData = (Keys.Control Or Keys.V) Or keyData = (Keys.Control Or Keys.A)) Then Return False
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
     Private Sub btnEnter_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnter.MouseEnter
         btnEnter.BackColor = System.Drawing.Color.FromKnownColor(System.Drawing.KnownColor.ActiveBorder)
     End Sub

@@ -100,6 +100,10 @@ Public Class LoanScreenTests
         Assert.False(KeyGetsIn(loan.txtLoanAmount, "."c))
         Assert.True(KeyGetsIn(loan.txtYears, "."c))
         Assert.False(KeyGetsIn(loan.txtMonths, "."c))
+        ' Paste and select all stay with the box instead of starting Print Preview and Save As.
+        loan.txtLoanAmount.Select()
+        Assert.False(KeyTaken(loan.txtLoanAmount, Keys.Control Or Keys.V))
+        Assert.False(KeyTaken(loan.txtLoanAmount, Keys.Control Or Keys.A))
 
         EnterLoan(loan, "100000", "6", "30")
         ' After OK, Mono raises Leave again with the box still active: the message must not return.

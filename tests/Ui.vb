@@ -74,6 +74,14 @@ Module Ui
         Return Not e.Handled
     End Function
 
+    ''' <summary>
+    ''' Offers a key to the control's command keys, as a press does before the control gets it;
+    ''' true when a shortcut took it.
+    ''' </summary>
+    Public Function KeyTaken(ByVal control As Control, ByVal keyData As Keys) As Boolean
+        Return GetType(Control).GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {Message.Create(control.Handle, &H100, IntPtr.Zero, IntPtr.Zero), keyData})
+    End Function
+
     Public Sub SetPrivate(ByVal target As Object, ByVal name As String, ByVal value As Object)
         target.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(target, value)
     End Sub
