@@ -77,10 +77,12 @@ Public Class LoanCalculation
         txtRename.Visible = False
     End Sub
     Private Sub LoanCalculation_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Yes saves before closing, Cancel keeps the form open, and No closes without saving.
+        ' Yes saves before closing, Cancel keeps the form open, and No closes without saving. A Yes
+        ' whose save dialog is cancelled keeps the form open too, as nothing was saved.
         Dim msgb As DialogResult = MessageBox.Show("Do you want to save the changes?", "Loan Calculator", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
         If msgb = DialogResult.Yes Then
             Call SaveToolStripMenuItem_Click(sender, e)
+            If sFilePath = "" Then e.Cancel = True
         ElseIf msgb = DialogResult.Cancel Then
             e.Cancel = True
         End If

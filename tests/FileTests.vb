@@ -85,7 +85,11 @@ Public Class FileTests
         Assert.True(IO.File.Exists(path))
         Assert.True(window.IsDisposed)
 
+        ' Yes on a loan never saved, then Cancel in the save dialog, keeps the window open.
         Dim other = ShowLoans()
+        SetPrivate(other, "sFilePath", "")
+        Assert.Equal(1, Answering("Save wlc Document", DialogResult.Cancel, Sub() Answering("Loan Calculator", DialogResult.Yes, AddressOf other.Close)))
+        Assert.True(other.Visible)
         Assert.Equal(1, Answering("Loan Calculator", DialogResult.No, AddressOf other.Close))
         Assert.True(other.IsDisposed)
     End Sub

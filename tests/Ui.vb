@@ -24,14 +24,14 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Runs action, answering every message box titled caption with result; returns how many
-    ''' were answered.
+    ''' Runs action, answering every message box or dialog titled caption with result; returns how
+    ''' many were answered.
     ''' </summary>
     Public Function Answering(ByVal caption As String, ByVal result As DialogResult, ByVal action As Action) As Integer
         Dim answered As Integer = 0
         Dim timer As New Timer With {.Interval = 20}
         AddHandler timer.Tick, Sub()
-                                   For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" And f.Text = caption).ToList()
+                                   For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal And f.Text = caption).ToList()
                                        box.DialogResult = result
                                        answered += 1
                                    Next
