@@ -218,8 +218,13 @@ Public Class LoanCalculation
         Projectserializer.Serialize(sFilePath, LoanCalc)
     End Sub
     Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
+        ' A cancelled dialog leaves sFilePath empty, so nothing is written, and the old path is
+        ' restored.
+        Dim OldPath As String = sFilePath
+        sFilePath = ""
         OpenSaveDialog()
         SaveAsFiles()
+        If sFilePath = "" Then sFilePath = OldPath
         lbLocation.Text = sFilePath
     End Sub
     Private Sub OpenSaveDialog()
