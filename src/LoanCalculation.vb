@@ -129,13 +129,17 @@ Public Class LoanCalculation
         Dim objWebReq As System.Net.WebRequest = System.Net.WebRequest.Create(URL)
         objWebReq.Credentials = System.Net.CredentialCache.DefaultCredentials
         Dim objResp As System.Net.HttpWebResponse = objWebReq.GetResponse()
-        Dim objStream As IO.Stream = objResp.GetResponseStream()
-        Dim objSR As New IO.StreamReader(objStream)
-        Dim sTemp As String = objSR.ReadToEnd()
-        objSR.Close()
-        objStream.Close()
-        objResp.Close()
-        Return sTemp
+        ' The response is closed even when the read fails.
+        Try
+            Dim objStream As IO.Stream = objResp.GetResponseStream()
+            Dim objSR As New IO.StreamReader(objStream)
+            Dim sTemp As String = objSR.ReadToEnd()
+            objSR.Close()
+            objStream.Close()
+            Return sTemp
+        Finally
+            objResp.Close()
+        End Try
     End Function
     Public Sub LoanNewTab()
         Dim newTabpage As New TabPage
