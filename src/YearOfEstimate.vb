@@ -24,13 +24,13 @@ Public Class YearOfEstimate
 
 
     ''' <summary>
-    ''' Amount, PaymentIP and AdditionalPrinciple are not assigned here and stay at the Decimal
-    ''' default of 0.
+    ''' Amount, InterestAmount, PaymentIP and AdditionalPrinciple are not assigned here and stay at
+    ''' the Decimal default of 0.
     ''' </summary>
     Public Sub New(ByVal Month As Integer, ByVal Paymentdate As DateTime, ByVal InterestRate As Decimal, ByVal Principle As Decimal, ByVal balance As Decimal)
         Me.d_Months = Month
         Me.d_PaymentDate = Paymentdate
-        Me.d_InterestAmount = InterestRate
+        Me.d_InterestRate = InterestRate
         Me.d_Principle = Principle
         Me.d_CurrentUnpaidPrinciple = balance
     End Sub
