@@ -550,7 +550,9 @@ Public Class LoanUserControl
     Private Sub caleInterestOnly()
 
 
-        If txtPaidOff.Text <> "" And txtLoanAmount.Text <> "" Then
+        ' Reads the payment box, which is set before this runs; Total Amount Paid is only set after
+        ' it, from this sum.
+        If txtMonthlyPayment.Text <> "" And txtLoanAmount.Text <> "" Then
             InterestOnly = 0
 
             For Each y As YearOfEstimate In Me.YearOfEstimate

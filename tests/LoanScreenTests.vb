@@ -12,6 +12,13 @@ Public Class LoanScreenTests
         Assert.Equal(500D, loan.YearOfEstimate(0).InterestAmount)
         Assert.Equal(99.55D, Math.Round(loan.YearOfEstimate(0).Principle, 2))
         Assert.Equal(360, loan.DataGridView1.Rows.Count)
+
+        ' A one-digit rate typed last gives the same totals.
+        Dim rateLast = ShowLoans().userControl(0)
+        rateLast.txtLoanAmount.Text = "100000"
+        rateLast.txtYears.Text = "30"
+        rateLast.txtInterestRate.Text = "6"
+        Assert.Equal({"115,838.19", "215,838.19", "0.00"}, {rateLast.txtIneterestOnly.Text, rateLast.txtPaidOff.Text, rateLast.txtInterestSavingAddition.Text})
     End Sub
 
     <Fact>
