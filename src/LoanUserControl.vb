@@ -926,9 +926,10 @@ Public Class LoanUserControl
         Dim PaymentText, YearMonth, JustTerm, YearReduce As String
         Dim datasource As Microsoft.Reporting.WinForms.ReportDataSource
         ' "Years" is used only when the year count is above 1.
-        If CType(txtYearreducing.Text, Double) > 1 And CType(txtMonthReducing.Text, Double) > 1 Then
+        ' Val reads the empty boxes of a loan not yet calculated as 0.
+        If Val(txtYearreducing.Text) > 1 And Val(txtMonthReducing.Text) > 1 Then
             YearReduce = txtYearreducing.Text & " Years " & txtMonthReducing.Text & " Months"
-        ElseIf CType(txtYearreducing.Text, Double) > 1 Then
+        ElseIf Val(txtYearreducing.Text) > 1 Then
             YearReduce = txtYearreducing.Text & " Years " & txtMonthReducing.Text & " Month"
         Else
             YearReduce = txtYearreducing.Text & " Year " & txtMonthReducing.Text & " Months"

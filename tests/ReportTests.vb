@@ -27,6 +27,11 @@ Public Class ReportTests
         Assert.Contains("Payment Label: Monthly Payment:", report)
         Assert.Equal(360, ScheduleRows(report))
         preview.Close()
+
+        ' A loan not yet calculated previews with its empty results.
+        ShowLoans().userControl(0).PPreview()
+        Pump()
+        OpenWindow("Loan Calculation - Print Preview").Close()
     End Sub
 
     <Fact>
