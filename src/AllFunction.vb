@@ -9,6 +9,15 @@ Module AllFunction
         Return Decimal.TryParse(text, value) AndAlso value = Decimal.Truncate(value)
     End Function
 
+    ''' <summary>
+    ''' In a text box, Ctrl+V pastes and Ctrl+A selects all; they reach the window's Print Preview
+    ''' and Save As shortcuts only from other controls. Under Mono the first container above the
+    ''' box takes menu shortcuts, so both the window and each loan ask this.
+    ''' </summary>
+    Public Function TextBoxKeepsKey(ByVal active As Control, ByVal keyData As Keys) As Boolean
+        Return TypeOf active Is TextBox And (keyData = (Keys.Control Or Keys.V) Or keyData = (Keys.Control Or Keys.A))
+    End Function
+
     Public Sub DataGridViewErrorMessage()
         MessageBox.Show("Please enter an amount in the Additional Payment cell.", "Additional Payment", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub

@@ -51,8 +51,7 @@ Public Class LoanCalculation
         AllFunction.TabRight_Click(ContextMenuStrip1, sender, e)
     End Sub
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
-        ' The rename box keeps Ctrl+V and Ctrl+A, as the loan's boxes do (LoanUserControl.ProcessCmdKey).
-        If TypeOf ActiveControl Is TextBox And (keyData = (Keys.Control Or Keys.V) Or keyData = (Keys.Control Or Keys.A)) Then Return False
+        If AllFunction.TextBoxKeepsKey(ActiveControl, keyData) Then Return False
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
     Private Sub DeleteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteToolStripMenuItem.Click

@@ -872,12 +872,8 @@ Public Class LoanUserControl
     End Sub
 
 #End Region
-    ''' <summary>
-    ''' In a text box, Ctrl+V pastes and Ctrl+A selects all; they reach the window's Print Preview
-    ''' and Save As shortcuts only from other controls.
-    ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
-        If TypeOf ActiveControl Is TextBox And (keyData = (Keys.Control Or Keys.V) Or keyData = (Keys.Control Or Keys.A)) Then Return False
+        If AllFunction.TextBoxKeepsKey(ActiveControl, keyData) Then Return False
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
