@@ -37,7 +37,7 @@ Module AllFunction
     ''' Draws one tab header, the selected one in the window's teal, and keeps the selected
     ''' header's left edge and size for the rename box.
     ''' </summary>
-    Public Sub tabControl1_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs, ByVal tabs As TabControl, ByRef LocationX As Decimal, ByRef LWidth As Decimal, ByRef LHeight As Decimal)
+    Public Sub DrawTabHeader(ByVal sender As Object, ByVal e As DrawItemEventArgs, ByVal tabs As TabControl, ByRef LocationX As Decimal, ByRef LWidth As Decimal, ByRef LHeight As Decimal)
         Dim text As String = tabs.TabPages(e.Index).Text
         If e.Index = tabs.SelectedIndex Then
             e.Graphics.FillRectangle(Brushes.Teal, e.Bounds)

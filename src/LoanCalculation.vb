@@ -25,11 +25,11 @@ Public Class LoanCalculation
         ' Owner drawing lets AllFunction draw each tab header itself, using the tab geometry
         ' fields of this form.
         TabControl1.DrawMode = TabDrawMode.OwnerDrawFixed
-        AddHandler TabControl1.DrawItem, AddressOf tabControl1_DrawItem
+        AddHandler TabControl1.DrawItem, AddressOf TabControl1_DrawItem
     End Sub
 
-    Private Sub tabControl1_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
-        AllFunction.tabControl1_DrawItem(sender, e, TabControl1, LocationX, LWidth, LHeight)
+    Private Sub TabControl1_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
+        AllFunction.DrawTabHeader(sender, e, TabControl1, LocationX, LWidth, LHeight)
     End Sub
     Private Sub TabControl1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TabControl1.KeyUp
         ' Points the form's Enter key at the selected loan's Enter button.
@@ -86,7 +86,7 @@ Public Class LoanCalculation
             e.Cancel = True
         End If
     End Sub
-    Private Sub checking_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LoanCalculation_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         OpenURL()
         CustomerAlert()
         TabControl1.BringToFront()
@@ -247,7 +247,7 @@ Public Class LoanCalculation
         ' Once a file is open or data has changed, the chosen file opens in a separate window
         ' instead of replacing this one.
         If sFilePath <> "" Or DataChange Then
-            openfunction()
+            OpenInNewWindow()
         Else
             OpenOpenDialog()
             OpenFiles()
@@ -255,7 +255,7 @@ Public Class LoanCalculation
             lbLocation.Text = sFilePath
         End If
     End Sub
-    Private Sub openfunction()
+    Private Sub OpenInNewWindow()
         ' OpenNewdata sends the dialog's result to NewFileLocation instead of sFilePath.
         OpenNewdata = True
         NewFileLocation = ""

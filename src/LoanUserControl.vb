@@ -65,13 +65,13 @@ Public Class LoanUserControl
         InitializeComponent()
         ' Owner drawing must be switched on for DrawItem to be raised.
         TabControl2.DrawMode = Windows.Forms.TabDrawMode.OwnerDrawFixed
-        AddHandler TabControl2.DrawItem, AddressOf tabControl1_DrawItem
+        AddHandler TabControl2.DrawItem, AddressOf TabControl2_DrawItem
     End Sub
-    Private Sub tabControl1_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs)
-        AllFunction.tabControl1_DrawItem(sender, e, TabControl2, LocationX, LWidth, LHeight)
+    Private Sub TabControl2_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs)
+        AllFunction.DrawTabHeader(sender, e, TabControl2, LocationX, LWidth, LHeight)
     End Sub
 
-    Private Sub HomeEquity_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub LoanUserControl_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Setting Text on the drop-down list selects the Monthly item, so the frequency branches
         ' have a match from the start.
         comboboxTerm.Text = "Monthly"
