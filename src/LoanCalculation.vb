@@ -110,8 +110,7 @@ Public Class LoanCalculation
     End Sub
     Private Sub CustomerAlert()
         Try
-            Dim Content As String = ""
-            Content = ReadOnlineTextFile("http://www.vendor.example/FreeSoftware.txt")
+            Dim Content As String = ReadOnlineTextFile("http://www.vendor.example/FreeSoftware.txt")
             ' The label stays hidden on an empty reply or any failure, because CustomerAlert
             ' swallows the exceptions.
             If Content <> "" Then
@@ -198,7 +197,6 @@ Public Class LoanCalculation
         Dim month As String = ""
         LoanCalc.LoanList.Clear()
         For i = 0 To userControl.Count - 1
-            Dim LData As New LoanData
             ' Any term text other than the four listed is saved as "Annually".
             If userControl(i).comboboxTerm.Text = "Monthly" Then
                 month = "Monthly"
@@ -211,7 +209,7 @@ Public Class LoanCalculation
             Else
                 month = "Annually"
             End If
-            LData = New LoanData(userControl(i).RALoanAmount, userControl(i).RAYear, userControl(i).RARate, userControl(i).RaTerm, userControl(i).txtDate.Text, TabControl1.TabPages(i + 1).Text, userControl(i).YearOfEstimate, month)
+            Dim LData As New LoanData(userControl(i).RALoanAmount, userControl(i).RAYear, userControl(i).RARate, userControl(i).RaTerm, userControl(i).txtDate.Text, TabControl1.TabPages(i + 1).Text, userControl(i).YearOfEstimate, month)
             LData.txtLoanAmount = userControl(i).txtLoanAmount.Text
             LData.txtRate = userControl(i).txtInterestRate.Text
             LData.txtYear = userControl(i).txtYears.Text
@@ -299,7 +297,6 @@ Public Class LoanCalculation
         ' A missing path or file leaves LoanCalc unchanged, so OpenLoan shows the current loans.
         If sFilePath = "" Then Exit Sub
         If File.Exists(sFilePath) = False Then Exit Sub
-        LoanCalc = New LoanCalc
         LoanCalc = Projectserializer.Deserialize(sFilePath)
     End Sub
     Dim OpenNewdata As Boolean

@@ -362,7 +362,7 @@ Public Class LoanUserControl
                     ' loan is passed as a negative value so Pmt returns a positive payment. For
                     ' example, 100000 at 6% Monthly over 360 periods uses a rate of 0.005 and
                     ' gives a payment of about 599.55.
-                    MonthlyPayment = CType(Pmt(CType(InterestRate / 100 / monthsInYear, Double), CType(Convert.ToDecimal(txtMonths.Text), Double), CType(-LoanAmount, Double), 0, DueDate.EndOfPeriod), Decimal)
+                    MonthlyPayment = Pmt(InterestRate / 100 / monthsInYear, Convert.ToDecimal(txtMonths.Text), -LoanAmount, 0, DueDate.EndOfPeriod)
                     txtMonthlyPayment.Text = FormatNumber(MonthlyPayment, 2)
                 End If
             End If
@@ -382,9 +382,7 @@ Public Class LoanUserControl
         Dim currentLoanAmount, MonthlyInterest, monthlyPrinciple, monthlyEndBalance As Decimal
 
 
-        Dim aYearOfEstimate = New YearOfEstimate()
         Dim monthOrYear As Integer
-        monthOrYear = 0
         calMonthlyPayment()
         If txtInterestRate.Text <> "" Then
             If comboboxTerm.Text = "Monthly" Then
@@ -443,8 +441,7 @@ Public Class LoanUserControl
                     startDate = DateAdd("D", monthOrYear, txtDate.Text)
                 End If
 
-                aYearOfEstimate = New YearOfEstimate(CType(i, Integer), startDate, currentLoanAmount, MonthlyrateChage, MonthlyInterest, monthlyPrinciple, MonthlyPayment, count, monthlyEndBalance)
-                Me.YearOfEstimate.Add(aYearOfEstimate)
+                Me.YearOfEstimate.Add(New YearOfEstimate(i, startDate, currentLoanAmount, MonthlyrateChage, MonthlyInterest, monthlyPrinciple, MonthlyPayment, count, monthlyEndBalance))
 
                 currentLoanAmount = monthlyEndBalance
             Next
@@ -653,9 +650,7 @@ Public Class LoanUserControl
             ' user answers No.
             If chkAllMonths.Checked = True Then
 
-                Dim box = MessageBox.Show("Are you sure, you want to pay " & txtPayAdditionPrinciple.Text & " additional amount for all payments.", "Confirm Additional Amount", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-
-                If box = DialogResult.Yes Then
+                If MessageBox.Show("Are you sure, you want to pay " & txtPayAdditionPrinciple.Text & " additional amount for all payments.", "Confirm Additional Amount", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                     For Each y As YearOfEstimate In Me.YearOfEstimate
 
                         y.AdditionalPrinciple = PayAdditional
@@ -835,9 +830,7 @@ Public Class LoanUserControl
 
 
     Private Function AdditionalAlertMessage()
-        Dim box = MessageBox.Show(AdditionAlertMessage, "Confirm Additonal Amount", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-
-        If box = DialogResult.Yes Then
+        If MessageBox.Show(AdditionAlertMessage, "Confirm Additonal Amount", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Return True
 
         Else
